@@ -139,11 +139,13 @@ Public Class frmWeatherWatcher
                     Case Is = Windows.Forms.DialogResult.Abort
                         'Exit program
                         Me.Close()
+                        Exit Sub
                 End Select
             Loop
 
             'Restore popup position
             Me.Location = DisplayPosition
+            Me.TopMost = AlwaysOnTop
 
             'Setup Complete, turn on timer to check for weather updates
             tmrMain.Enabled = True
@@ -372,6 +374,7 @@ Public Class frmWeatherWatcher
             End Select
 
         Loop Until SetupComplete()
+        Me.TopMost = AlwaysOnTop
 
         'Restart timer
         tmrMain.Enabled = TimerStatus

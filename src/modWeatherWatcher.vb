@@ -20,14 +20,17 @@ Module modWeatherWatcher
     ''' below.
     ''' </summary>
     Friend Const STATION_TOKEN As String = "{station}"
-    Friend Const API_URL As String = "https://api.weather.gov"
-    Friend Const URL_CountyData As String = API_URL & "/zones/county/"
-    Friend Const URL_IconList As String = API_URL & "/icons"
-    Friend Const URL_Observation As String = API_URL & "/stations/{station}/observations/latest?require_qc=false"
+    ''' <summary>
+    ''' The environment variable WEATHERWATCHER_API, when set, points the program at another server.
+    ''' </summary>
+    Friend ReadOnly API_URL As String = If(Environment.GetEnvironmentVariable("WEATHERWATCHER_API"), "https://api.weather.gov")
+    Friend ReadOnly URL_CountyData As String = API_URL & "/zones/county/"
+    Friend ReadOnly URL_IconList As String = API_URL & "/icons"
+    Friend ReadOnly URL_Observation As String = API_URL & "/stations/{station}/observations/latest?require_qc=false"
     ''' <summary>
     ''' limit=500 caps how many stations a single request returns for a state.
     ''' </summary>
-    Friend Const URL_Stations As String = API_URL & "/stations?state={state}&limit=500"
+    Friend ReadOnly URL_Stations As String = API_URL & "/stations?state={state}&limit=500"
 
     Friend Const DEG_F As String = "F"
     Friend Const DEG_C As String = "C"
@@ -105,6 +108,61 @@ Module modWeatherWatcher
         NoDefault = 2
         UnknownError = 3
     End Enum
+
+    ' ********************************************************************************************
+    ' *----------------------------------------------------------------------- SUBROUTINE: InitASCII
+    ' *  Initializes the ASCII constants
+    ' *
+    ' *  PARAMS:
+    ' *  RETURNS:
+    ' *  NOTES:
+    ' *  No routine of this program reads an ASCII constant, so there is nothing to set.
+    ' ********************************************************************************************
+    Friend Sub InitASCII()
+    End Sub
+
+    ' ********************************************************************************************
+    ' *-------------------------------------------------------------------- FUNCTION: AddDataColumn
+    ' *  Adds a string column to a datatable
+    ' *
+    ' *  PARAMS:
+    ' *     dt  -- the datatable, by reference
+    ' *     Name  -- the column name
+    ' *     Caption  -- the column caption
+    ' *     AllowNull  -- whether the column accepts null values
+    ' *     IsUnique  -- whether each value in the column must be unique
+    ' *     DefaultValue  -- the value of the column in a new row
+    ' *     ErrMsg  -- error message if function returns false
+    ' *  RETURNS:
+    ' *     Whether the column was added
+    ' ********************************************************************************************
+    Friend Function AddDataColumn(ByRef dt As DataTable, ByVal Name As String, ByVal Caption As String,
+                                  ByVal AllowNull As Boolean, ByVal IsUnique As Boolean,
+                                  ByVal DefaultValue As String,
+                                  Optional ByRef ErrMsg As String = "") As Boolean
+
+        Dim dc As New DataColumn
+
+        Try
+
+            dc.DataType = Type.GetType("System.String")
+            dc.AllowDBNull = AllowNull
+            dc.Unique = IsUnique
+            dc.Caption = Caption
+            dc.ColumnName = Name
+            dc.DefaultValue = DefaultValue
+            dt.Columns.Add(dc)
+            AddDataColumn = True
+
+        Catch ex As Exception
+            LogException(ex, False)
+            ErrMsg = ex.Message
+            AddDataColumn = False
+        End Try
+
+        dc = Nothing
+
+    End Function
 
     ' ********************************************************************************************
     ' *-------------------------------------------------------------------------- Routine: IsTrue
@@ -315,8 +373,8 @@ Module modWeatherWatcher
         ' First, remove potential weather type and size from the URL
         Dim x() As String = Split(_iconURL, "?", , CompareMethod.Binary)
 
-        ' Second, strip off leading https://api.weather.gov/icons/ 
-        Dim f As String = Replace(x(0), "https://api.weather.gov/icons/", "")
+        ' Second, strip off the leading icon list URL and its slash
+        Dim f As String = Replace(x(0), URL_IconList & "/", "")
 
         ' Third, replace the slash with underscore
         f = Replace(f, "/", "_")
@@ -346,7 +404,7 @@ Module modWeatherWatcher
     ' *  09-29-20  Debugged and Tested; works fine
     ' *  11-03-21  Added Try/Catch loop
     ' ********************************************************************************************
-    Friend Function GetIconList(ByRef icons As SortedList(Of String, String), Optional ErrMsg As String = "") As Boolean
+    Friend Function GetIconList(ByRef icons As SortedList(Of String, String), Optional ByRef ErrMsg As String = "") As Boolean
 
         Try
 
