@@ -373,7 +373,7 @@ Partial Class dlgDetails
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.None
         Me.Name = "dlgDetails"
         Me.ShowInTaskbar = False
-        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.Manual
         CType(Me.imgWeather, System.ComponentModel.ISupportInitialize).EndInit()
         Me.tabDetails.ResumeLayout(False)
         Me.pgDetails.ResumeLayout(False)

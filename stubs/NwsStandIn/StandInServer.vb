@@ -35,6 +35,7 @@ Public Class StandInServer
                 reply = Problem(500, "Internal Server Error", ex.Message)
             End Try
             Try
+                ctx.Response.KeepAlive = False ' a stopped server leaves no open connection behind
                 ctx.Response.StatusCode = reply.Status
                 ctx.Response.ContentType = reply.Type
                 ctx.Response.ContentLength64 = reply.Body.Length

@@ -30,8 +30,11 @@ Namespace SplashScreen
         End Sub
 
         Private Sub tmrClose_Tick(sender As Object, e As EventArgs) Handles tmrClose.Tick
-            tmrClose.Stop()
             Close()
+        End Sub
+
+        Private Sub SplashScreen_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
+            tmrClose.Stop()
         End Sub
 
     End Class
