@@ -25,7 +25,7 @@ Namespace SplashScreen
             tmrClose.Interval = CInt(Seconds * 1000)
             tmrClose.Start()
             Show()
-            Refresh()
+            Application.DoEvents()
 
         End Sub
 
