@@ -482,16 +482,15 @@ Public Class clsPostalAbbreviations
         Dim PostalData() As String = FullName(strAbbrev)
 
         ' With all three flags False, the result is always False.
+        ' Each flag that is set adds its type, so a code of any included type is valid.
         If IncludeStates Then
             IsValid = (PostalData(1) = "S")
-        Else
-            If IncludeTerritories Then
-                IsValid = (PostalData(1) = "T")
-            Else
-                If IncludeMilitary Then
-                    IsValid = (PostalData(1) = "A")
-                End If
-            End If
+        End If
+        If IncludeTerritories AndAlso Not IsValid Then
+            IsValid = (PostalData(1) = "T")
+        End If
+        If IncludeMilitary AndAlso Not IsValid Then
+            IsValid = (PostalData(1) = "A")
         End If
         Return IsValid
 
@@ -507,16 +506,15 @@ Public Class clsPostalAbbreviations
         Dim PostalData() As String = Abbreviation(strName)
 
         ' With all three flags False, the result is always False.
+        ' Each flag that is set adds its type, so a name of any included type is valid.
         If IncludeStates Then
             IsValid = (PostalData(1) = "S")
-        Else
-            If includeTerritories Then
-                IsValid = (PostalData(1) = "T")
-            Else
-                If IncludeMilitary Then
-                    IsValid = (PostalData(1) = "A")
-                End If
-            End If
+        End If
+        If includeTerritories AndAlso Not IsValid Then
+            IsValid = (PostalData(1) = "T")
+        End If
+        If IncludeMilitary AndAlso Not IsValid Then
+            IsValid = (PostalData(1) = "A")
         End If
         Return IsValid
 

@@ -151,7 +151,7 @@ Public Class dlgDetails
         Select Case DistanceUnit
             Case "km"
                 MetricLowUnit = "m"
-                MetricLowThreshold = 1000
+                MetricLowThreshold = 1
                 MetricHighThreshold = 1000
                 Visibility = Visibility / 1000
             Case "mi"

@@ -233,10 +233,11 @@ Public Class frmWeatherWatcher
                 End If
         End Select
 
-        ' Runs for every button release, so any click ends a drag and re-enables the timer.
+        ' Runs for every button release, so any click ends a drag and re-enables the timer, unless
+        ' the context menu is open: its Closing handler turns the timer back on.
         m_Dragging = False
         Me.Capture = False
-        tmrMain.Enabled = True
+        tmrMain.Enabled = Not mnuContext.Visible
 
     End Sub
 

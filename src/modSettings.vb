@@ -144,14 +144,16 @@ Module modSettings
     Friend Property RegistryDWord(ByVal ValueName As String, Optional ByVal DefaultValue As Integer = 0) As Integer
 
         Get
-            Dim regKey As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(KeyName(MyTrademark, MyName), False)
-            If (IsNothing(regKey)) Then Return DefaultValue
-            ' CInt also accepts a numeric string stored under this name; a non-numeric one throws.
-            Return CInt(regKey.GetValue(ValueName, DefaultValue))
+            Using regKey As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(KeyName(MyTrademark, MyName), False)
+                If (IsNothing(regKey)) Then Return DefaultValue
+                ' CInt also accepts a numeric string stored under this name; a non-numeric one throws.
+                Return CInt(regKey.GetValue(ValueName, DefaultValue))
+            End Using
         End Get
         Set(ByVal Value As Integer)
-            Dim regKey As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.CreateSubKey(KeyName(MyTrademark, MyName))
-            regKey.SetValue(ValueName, Value, RegistryValueKind.DWord)
+            Using regKey As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.CreateSubKey(KeyName(MyTrademark, MyName))
+                regKey.SetValue(ValueName, Value, RegistryValueKind.DWord)
+            End Using
         End Set
     End Property
 
@@ -162,15 +164,17 @@ Module modSettings
             ' A missing key means nothing has been saved yet, so the default is returned; a
             ' missing value within an existing key also falls back to DefaultValue through
             ' GetValue.
-            Dim regKey As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(KeyName(MyTrademark, MyName), False)
-            If (IsNothing(regKey)) Then Return DefaultValue
-            Return regKey.GetValue(ValueName, DefaultValue).ToString
+            Using regKey As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(KeyName(MyTrademark, MyName), False)
+                If (IsNothing(regKey)) Then Return DefaultValue
+                Return regKey.GetValue(ValueName, DefaultValue).ToString
+            End Using
         End Get
         Set(ByVal Value As String)
             ' CreateSubKey opens the key for writing, creating HKCU\Software\<trademark>\<name> on
             ' first save.
-            Dim regKey As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.CreateSubKey(KeyName(MyTrademark, MyName))
-            regKey.SetValue(ValueName, Value, RegistryValueKind.String)
+            Using regKey As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.CreateSubKey(KeyName(MyTrademark, MyName))
+                regKey.SetValue(ValueName, Value, RegistryValueKind.String)
+            End Using
         End Set
     End Property
 

@@ -294,6 +294,8 @@ Module modWeatherWatcher
 
         ' ServicePointManager.SecurityProtocol is process-wide. Setting it here also applies to
         ' every later connection the program makes.
+        Dim strmx As Stream = Nothing
+        Dim fstrm As FileStream = Nothing
         Try
 
             ' Enable TLS 1.2
@@ -306,17 +308,22 @@ Module modWeatherWatcher
             ' _iconfile is set before the download starts, so the catch below knows which partly
             ' written file to remove.
             _iconfile = GetIconFileName(strURL)
+            ' An icon already on disk is kept, and used, unless the caller asks to overwrite it.
+            If Not boolOverwrite AndAlso File.Exists(_iconfile) Then
+                _icon = Image.FromFile(_iconfile)
+                Return True
+            End If
 
             ' Break out the filename and path from the URL
             Dim x() As String = Split(strURL, "/")
             Dim idx As Integer = x.Length
 
             ' Get icon from URL
-            Dim strmx As Stream = wc.OpenRead(strURL)
+            strmx = wc.OpenRead(strURL)
             ' if output file already exists, delete the current file
             If File.Exists(_iconfile) Then File.Delete(_iconfile)
             ' create the output file
-            Dim fstrm As FileStream = File.Create(_iconfile)
+            fstrm = File.Create(_iconfile)
             ' copy web data to memory, then to the output file
             Dim ms As New MemoryStream
             ' The download is copied to memory first, so the same bytes can go both to the file
@@ -338,6 +345,9 @@ Module modWeatherWatcher
         Catch ex As Exception
 
             ErrMsg = ex.Message
+            ' The streams are closed first, or the partly written file would still be open.
+            If strmx IsNot Nothing Then strmx.Close()
+            If fstrm IsNot Nothing Then fstrm.Close()
             ' This removes a partly written file, so a failed download does not leave a broken
             ' icon under the name GetIconFileName produced.
             If File.Exists(_iconfile) Then File.Delete(_iconfile)
@@ -421,6 +431,7 @@ Module modWeatherWatcher
 
             Dim reader As New StreamReader(IconStream)
             Dim strHTML As String = reader.ReadToEnd()
+            reader.Close()
             ' The returned HTML format is a nested dictionary. Yuck.
 
             ' Get rid of the whitespaces, quotes, and curly braces {}
@@ -512,12 +523,12 @@ Module modWeatherWatcher
             Dim ObsStream As Stream = wc.OpenRead(strURL)
             Dim reader As New StreamReader(ObsStream)
             Dim strHTML As String = reader.ReadToEnd()
+            ' Close the observation stream before parsing, which may fail
+            ObsStream.Close()
 
             ' Parsing errors thrown by clsObservation are caught below as well. obs is replaced
             ' only when construction succeeds.
             obs = New clsObservation(strHTML)
-            ' Close the observation stream
-            ObsStream.Close()
 
             Return True
 

@@ -53,4 +53,23 @@ Public Class ObservationTests
         Assert.Equal(IconsPath & "land_night_rain.png", GetIconFileName(URL_IconList & "/land/night/rain?size=small"))
     End Sub
 
+    <Fact>
+    Public Sub IconDownloadThatIsNoPictureFailsAndLeavesNoFileOrConnection()
+        Dim file As String = ""
+        Dim icon As Image = Nothing
+        Dim msg As String = ""
+        Dim service As Net.ServicePoint = Net.ServicePointManager.FindServicePoint(New Uri(API_URL))
+        Dim limit As Integer = service.ConnectionLimit
+        service.ConnectionLimit = 1
+        Try
+            Assert.False(GetIcon(Replace(URL_Stations, "{state}", "TX"), IconsPath, True, file, icon, msg))
+            Assert.NotEqual("", msg)
+            Assert.False(IO.File.Exists(file))
+            ' A response left open would hold the one connection, and the next download would wait.
+            Assert.True(Task.Run(Function() GetObservation("KDAL", Nothing)).Wait(10000))
+        Finally
+            service.ConnectionLimit = limit
+        End Try
+    End Sub
+
 End Class

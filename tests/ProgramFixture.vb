@@ -19,9 +19,6 @@ Public Class ProgramFixture
         Port = CType(probe.LocalEndpoint, IPEndPoint).Port
         probe.Stop()
         Environment.SetEnvironmentVariable("WEATHERWATCHER_API", "http://127.0.0.1:" & Port)
-        ' GetIconList leaves its response open, which holds one of the connections that Mono
-        ' allows to a server (two by default); each widget start in these tests calls it.
-        ServicePointManager.DefaultConnectionLimit = 100
         StartServer()
         PrepareProgram()
     End Sub

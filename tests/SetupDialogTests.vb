@@ -97,4 +97,14 @@ Public Class SetupDialogTests
         Assert.Equal(New Point(70, 80), SettingsPosition)
     End Sub
 
+    <Fact>
+    Public Sub StatesTerritoriesAndMilitaryCodesAreAllValid()
+        For Each code As String In {"TX", "PR", "AE"}
+            Assert.True(USPS.IsValidAbbreviation(code))
+            Assert.True(USPS.IsValidFullName(USPS.FullName(code)(0)))
+        Next
+        Assert.False(USPS.IsValidAbbreviation("PR", IncludeTerritories:=False))
+        Assert.False(USPS.IsValidAbbreviation("XX"))
+    End Sub
+
 End Class
