@@ -104,7 +104,7 @@ Public Class dlgDetails
             lblTemperature.Font = Arial12
             lblTemperature.BackColor = SystemColors.Control
             ' Only "F" triggers conversion. Any other unit shows the stored value as it is.
-            If TemperatureUnit = "F" Then Temperature = C_to_F(Temperature)
+            If TemperatureUnit = DEG_F Then Temperature = C_to_F(Temperature)
             lblTemperature.Text = Format(Math.Round(Temperature, 1), "0.0") & Chr(176) & TemperatureUnit
         End If
         Dim WindChill As Single = Observation.WindChill
@@ -115,7 +115,7 @@ Public Class dlgDetails
         Else
             lblWindChill.Font = Arial12
             lblWindChill.BackColor = SystemColors.Control
-            If TemperatureUnit = "F" Then WindChill = C_to_F(WindChill)
+            If TemperatureUnit = DEG_F Then WindChill = C_to_F(WindChill)
             lblWindChill.Text = Format(Math.Round(WindChill, 1), "0.0") & Chr(176) & TemperatureUnit
         End If
         Dim HeatIndex As Single = Observation.HeatIndex
@@ -126,7 +126,7 @@ Public Class dlgDetails
         Else
             lblHeatIndex.Font = Arial12
             lblHeatIndex.BackColor = SystemColors.Control
-            If TemperatureUnit = "F" Then HeatIndex = C_to_F(HeatIndex)
+            If TemperatureUnit = DEG_F Then HeatIndex = C_to_F(HeatIndex)
             lblHeatIndex.Text = Format(Math.Round(HeatIndex, 1), "0.0") & Chr(176) & TemperatureUnit
         End If
         Dim DewPoint As Single = Observation.DewPoint
@@ -137,7 +137,7 @@ Public Class dlgDetails
         Else
             lblDewPoint.Font = Arial12
             lblDewPoint.BackColor = SystemColors.Control
-            If TemperatureUnit = "F" Then DewPoint = C_to_F(DewPoint)
+            If TemperatureUnit = DEG_F Then DewPoint = C_to_F(DewPoint)
             lblDewPoint.Text = Format(Math.Round(DewPoint, 1), "0.0") & Chr(176) & TemperatureUnit
         End If
     End Sub

@@ -475,7 +475,7 @@ Public Class frmWeatherWatcher
             lblTemp.Text = "??"
         Else
             Val = Observation.Temperature
-            If TemperatureUnit = "F" Then
+            If TemperatureUnit = DEG_F Then
                 Val = C_to_F(Val)
             End If
             ' For example, 70.46 becomes "70.5 °F"; Chr(176) is the degree sign.

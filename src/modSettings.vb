@@ -18,7 +18,7 @@ Module modSettings
     ''' </summary>
     Friend ReadOnly Property KeyName As String
         Get
-            Return "Software\" & MyTrademark & "\"c & MyName
+            Return "Software\" & MyTrademark & "\" & MyName
         End Get
     End Property
 
@@ -26,7 +26,7 @@ Module modSettings
         Get
             ' The value is stored as the text "True" or "False"; any other stored text makes
             ' Boolean.Parse throw.
-            Return Boolean.Parse(RegistryString("AlwaysOnTop", CStr(False)))
+            Return Boolean.Parse(RegistryString("AlwaysOnTop", CStr(DEFAULT_AlwaysOnTop)))
         End Get
         Set(ByVal value As Boolean)
             RegistryString("AlwaysOnTop") = CStr(value)
@@ -35,7 +35,7 @@ Module modSettings
 
     Friend Property DistanceUnit As String
         Get
-            Return RegistryString("DistanceUnit", "km")
+            Return RegistryString("DistanceUnit", DEFAULT_DistanceUnit)
         End Get
         Set(ByVal value As String)
             RegistryString("DistanceUnit") = value
@@ -44,7 +44,7 @@ Module modSettings
 
     Friend Property PressureUnit As String
         Get
-            Return RegistryString("PressureUnit", "Pa")
+            Return RegistryString("PressureUnit", DEFAULT_PressureUnit)
         End Get
         Set(ByVal value As String)
             RegistryString("PressureUnit") = value
@@ -53,7 +53,7 @@ Module modSettings
 
     Friend Property SpeedUnit As String
         Get
-            Return RegistryString("SpeedUnit", "km/h")
+            Return RegistryString("SpeedUnit", DEFAULT_SpeedUnit)
         End Get
         Set(ByVal value As String)
             RegistryString("SpeedUnit") = value
@@ -76,7 +76,7 @@ Module modSettings
 
     Friend Property TemperatureUnit As String
         Get
-            Return RegistryString("TemperatureUnit", "C")
+            Return RegistryString("TemperatureUnit", DEFAULT_TemperatureUnit)
         End Get
         Set(ByVal value As String)
             RegistryString("TemperatureUnit") = value
@@ -130,7 +130,7 @@ Module modSettings
     Friend Property UpdateInterval As Integer
         Get
             ' Stored as a DWORD, not text, so it must be read through RegistryDWord.
-            Return RegistryDWord("UpdateInterval", 5)
+            Return RegistryDWord("UpdateInterval", DEFAULT_UpdateInterval)
         End Get
         Set(ByVal value As Integer)
             RegistryDWord("UpdateInterval") = value

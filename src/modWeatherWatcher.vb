@@ -994,8 +994,8 @@ Module modWeatherWatcher
         ' instead of failing on duplicate keys. The DEFAULT_ constants are used as keys, so the
         ' default units always pass SetupComplete.
         TemperatureUnits = New Dictionary(Of String, String)
-        TemperatureUnits.Add("C", "Celcius")
-        TemperatureUnits.Add("F", "Fahrenheit")
+        TemperatureUnits.Add(DEG_C, "Celcius")
+        TemperatureUnits.Add(DEG_F, "Fahrenheit")
 
         SpeedUnits = New Dictionary(Of String, String)
         SpeedUnits.Add(DEFAULT_SpeedUnit, "Kilometers/Hour")
