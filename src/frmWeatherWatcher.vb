@@ -254,7 +254,6 @@ Public Class frmWeatherWatcher
         Try
 
             Dim msg As String = ""          'Error message
-            Dim keyPath As String           'Registry key path
 
             'Check for internet connection
             If Not My.Computer.Network.IsAvailable Then
@@ -262,10 +261,6 @@ Public Class frmWeatherWatcher
                 ErrorToolTip.SetToolTip(lblError, "")
                 Throw New ApplicationException("No Internet")
             End If
-
-            'Get keyname path
-            keyPath = KeyName(MyTrademark,
-                              MyName)
 
             ' The timer only polls; fetching is gated here. With the last update at 10:00 and
             ' UpdateInterval 15, the first tick after 10:15 fetches.

@@ -314,10 +314,6 @@ Module modWeatherWatcher
                 Return True
             End If
 
-            ' Break out the filename and path from the URL
-            Dim x() As String = Split(strURL, "/")
-            Dim idx As Integer = x.Length
-
             ' Get icon from URL
             strmx = wc.OpenRead(strURL)
             ' if output file already exists, delete the current file
