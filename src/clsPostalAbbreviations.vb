@@ -306,7 +306,7 @@ Public Class clsPostalAbbreviations
         Get
             ' Returns array with abbreviation (0) and type (1)
 
-            Dim FullName(1) As String
+            Dim AbbrevData(1) As String
 
             ' Doubling single quotes keeps the name a single literal in the filter expression. For
             ' example O'Hare becomes 'O''Hare'. Without this, an apostrophe would break the Select
@@ -314,10 +314,10 @@ Public Class clsPostalAbbreviations
             Dim drows() As DataRow = dt.Select("FullName = '" & Replace(strName, "'", "''") & "'")
             ' Abbreviation and FullName are unique, so at most one row can match.
             If drows.Length > 0 Then
-                FullName(0) = drows(0)("Abbreviation").ToString
-                FullName(1) = drows(0)("Type").ToString
+                AbbrevData(0) = drows(0)("Abbreviation").ToString
+                AbbrevData(1) = drows(0)("Type").ToString
             End If
-            Return FullName
+            Return AbbrevData
         End Get
     End Property
 

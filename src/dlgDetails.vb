@@ -9,11 +9,11 @@ Public Class dlgDetails
     Dim Arial10 As New Font("Arial", 9.75, FontStyle.Bold)
     Dim Arial12 As New Font("Arial", 12.0, FontStyle.Bold)
 
-    Private Sub frmDetails_FormClosing(sender As Object, e As FormClosingEventArgs) Handles MyBase.FormClosing
+    Private Sub dlgDetails_FormClosing(sender As Object, e As FormClosingEventArgs) Handles MyBase.FormClosing
         DetailsPosition = Me.Location
     End Sub
 
-    Private Sub frmDetails_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub dlgDetails_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Try
             Me.Location = DetailsPosition
             DisplayWXdata()
@@ -143,28 +143,28 @@ Public Class dlgDetails
     End Sub
     Private Sub DisplayVisibility()
         Dim VisibilityUnit As String = DistanceUnit
-        Dim MetricLowUnit As String = ""
-        Dim MetricLowThreshold, MetricHighThreshold As Single
+        Dim SmallUnit As String = ""
+        Dim SmallUnitThreshold, SmallUnitsPerUnit As Single
         Dim Visibility As Single = Observation.Visibility
-        ' Any DistanceUnit other than "km" or "mi" leaves both thresholds at 0, so the stored
-        ' value is shown unchanged with that unit's name.
+        ' Any DistanceUnit other than "km" or "mi" leaves the threshold and factor at 0, so the
+        ' stored value is shown unchanged with that unit's name.
         Select Case DistanceUnit
             Case "km"
-                MetricLowUnit = "m"
-                MetricLowThreshold = 1
-                MetricHighThreshold = 1000
+                SmallUnit = "m"
+                SmallUnitThreshold = 1
+                SmallUnitsPerUnit = 1000
                 Visibility = Visibility / 1000
             Case "mi"
-                MetricLowUnit = "ft"
-                MetricLowThreshold = 0.1
-                MetricHighThreshold = 5280
+                SmallUnit = "ft"
+                SmallUnitThreshold = 0.1
+                SmallUnitsPerUnit = 5280
                 Visibility = m_to_mi(Visibility)
         End Select
-        ' Below the low threshold the value is scaled into the smaller unit. In miles, 0.05 mi
+        ' Below the threshold the value is scaled into the smaller unit. In miles, 0.05 mi
         ' becomes 0.05 × 5280 = 264 ft.
-        If Visibility < MetricLowThreshold Then
-            VisibilityUnit = MetricLowUnit
-            Visibility = MetricHighThreshold * Visibility
+        If Visibility < SmallUnitThreshold Then
+            VisibilityUnit = SmallUnit
+            Visibility = SmallUnitsPerUnit * Visibility
         End If
         ' Values under 1 keep two decimals. Anything larger is truncated by Int, not rounded, so
         ' 7.9 shows as 7.
@@ -192,7 +192,6 @@ Public Class dlgDetails
             ' The gust is added only when the stored gust is above zero.
             If Observation.WindGust > 0 Then
                 lblWind.Text = lblWind.Text & ", gusting to " & Math.Round(Gusts) & " " & SpeedUnit
-            Else
             End If
         End If
     End Sub

@@ -294,7 +294,7 @@ Module modWeatherWatcher
 
         ' ServicePointManager.SecurityProtocol is process-wide. Setting it here also applies to
         ' every later connection the program makes.
-        Dim strmx As Stream = Nothing
+        Dim webStream As Stream = Nothing
         Dim fstrm As FileStream = Nothing
         Try
 
@@ -315,7 +315,7 @@ Module modWeatherWatcher
             End If
 
             ' Get icon from URL
-            strmx = wc.OpenRead(strURL)
+            webStream = wc.OpenRead(strURL)
             ' if output file already exists, delete the current file
             If File.Exists(_iconfile) Then File.Delete(_iconfile)
             ' create the output file
@@ -324,7 +324,7 @@ Module modWeatherWatcher
             Dim ms As New MemoryStream
             ' The download is copied to memory first, so the same bytes can go both to the file
             ' and to the image.
-            strmx.CopyTo(ms)
+            webStream.CopyTo(ms)
             ms.WriteTo(fstrm)
             ' WriteTo copies the whole buffer whatever the Position, but CopyTo left the Position
             ' at the end. It is rewound here, or Image.FromStream would find no data to read.
@@ -333,7 +333,7 @@ Module modWeatherWatcher
             ' for as long as the image is used, so the stream has to stay open.
             _icon = Image.FromStream(ms)
             ' close the web stream
-            strmx.Close()
+            webStream.Close()
             ' close the file stream
             fstrm.Close()
             ' success!
@@ -342,7 +342,7 @@ Module modWeatherWatcher
 
             ErrMsg = ex.Message
             ' The streams are closed first, or the partly written file would still be open.
-            If strmx IsNot Nothing Then strmx.Close()
+            If webStream IsNot Nothing Then webStream.Close()
             If fstrm IsNot Nothing Then fstrm.Close()
             ' This removes a partly written file, so a failed download does not leave a broken
             ' icon under the name GetIconFileName produced.
@@ -577,12 +577,11 @@ Module modWeatherWatcher
             ' one line, which the loop then skips as the header. A final line break leaves an
             ' empty last entry that the loop still reaches.
             Dim x() As String = Split(str.ReadToEnd, vbCrLf)
-            ' This is the last index, not a count. The loop starts at 1, so the first line is
-            ' treated as a header and never loaded.
-            Dim lines As Integer = x.Length - 1
+            ' The loop starts at 1, so the first line is treated as a header and never loaded.
+            Dim lastLine As Integer = x.Length - 1
 
             ' Populate the data
-            For i As Integer = 1 To lines
+            For i As Integer = 1 To lastLine
 
                 y = Split(x(i), ",")
                 dr = dt.NewRow
