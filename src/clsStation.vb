@@ -38,9 +38,9 @@ Public Class clsStation
         Get
             ' True when State, CountyCode, CountyName or StationID is null or empty. StationName
             ' is not checked.
-            Return Not (Not String.IsNullOrEmpty(State) AndAlso
-                   Not String.IsNullOrEmpty(CountyCode) AndAlso
-                   Not String.IsNullOrEmpty(CountyName)) OrElse
+            Return String.IsNullOrEmpty(State) OrElse
+                   String.IsNullOrEmpty(CountyCode) OrElse
+                   String.IsNullOrEmpty(CountyName) OrElse
                    String.IsNullOrEmpty(StationID)
         End Get
     End Property
