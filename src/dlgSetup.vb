@@ -64,7 +64,8 @@ Public Class dlgSetup
 
     ''' <summary>
     ''' Opens with the current settings; the modSettings properties give the DEFAULT_ values where
-    ''' nothing is saved yet.
+    ''' nothing is saved yet. Load runs again each time the same dialog is shown again, so the
+    ''' lists are emptied before they are filled.
     ''' </summary>
     Private Sub dlgSetup_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Me.Location = SettingsPosition
@@ -75,6 +76,7 @@ Public Class dlgSetup
         chkAlwaysOnTop.Checked = AlwaysOnTop
         txtAuxiliaryProgram.Text = AuxiliaryProgram
         nudUpdateInterval.Value = UpdateInterval
+        cboState.Items.Clear()
         cboState.Items.AddRange(USPS.StateFullNameList(False))
         ' Choosing the saved station's state downloads its stations; the saved one is then chosen.
         Dim stn As clsStation = Station
@@ -149,6 +151,7 @@ Public Class dlgSetup
     ' default one when the current unit is not in the list.
     Private Sub FillUnits(cbo As ComboBox, units As Dictionary(Of String, String), current As String, defaultUnit As String)
         cbo.DisplayMember = "Value"
+        cbo.Items.Clear()
         For Each unit As KeyValuePair(Of String, String) In units
             cbo.Items.Add(unit)
         Next

@@ -128,9 +128,10 @@ Public Class WidgetTests
     End Sub
 
     <Fact>
-    Public Sub ExitInTheFirstRunDialogEndsTheProgram()
+    Public Sub FirstRunDialogComesBackAfterCancelAndExitEndsTheProgram()
         RegistryString("Station") = ""
         Dim shown As Integer = 0
+        Dim listSizes As String = ""
         ProgramFixture.OnUiThread(
             Sub()
                 Dim frm As New frmWeatherWatcher
@@ -139,8 +140,13 @@ Public Class WidgetTests
                         Dim dlg As dlgSetup = TryCast(f, dlgSetup)
                         If dlg Is Nothing OrElse Not dlg.Visible Then Return
                         shown += 1
-                        ' Should the dialog come back, a complete setting lets the loop end.
-                        If shown > 1 Then modSettings.Station = New clsStation(KDAL)
+                        If shown = 1 Then
+                            dlg.btnCancel.PerformClick()
+                            Return
+                        End If
+                        listSizes = dlg.cboState.Items.Count & "," & dlg.cboTemperature.Items.Count
+                        ' Should the dialog come back again, a complete setting lets the loop end.
+                        If shown > 2 Then modSettings.Station = New clsStation(KDAL)
                         dlg.btnExit.PerformClick()
                     End Sub)
                 frm.Show()
@@ -148,7 +154,8 @@ Public Class WidgetTests
                 answer.Stop()
                 Assert.True(frm.IsDisposed)
             End Sub)
-        Assert.Equal(1, shown)
+        Assert.Equal(2, shown)
+        Assert.Equal("51,2", listSizes)
     End Sub
 
     <Fact>
