@@ -461,7 +461,7 @@ Public Class frmWeatherWatcher
         End If
 
         ' Resets the background to the system Control colour on each update.
-        BackColor = Drawing.Color.FromName("Control")
+        BackColor = SystemColors.Control
 
 
         'Temperature
